@@ -3,12 +3,13 @@
 set -u
 cd "$(dirname "$0")"
 dotnet build CM38.slnx -v q -nologo || exit 1
+mkdir -p stubs/bin && gcc -shared -fPIC -o stubs/bin/ptyioctl.so stubs/ptyioctl.c -ldl || exit 1
 out=Tests/bin/Debug/net48
 # Debians Mono bringt keine Fassaden (System.Runtime, netstandard) mit: die des SDK daneben legen
 cp -n "$(readlink -f "$(command -v dotnet)" | xargs dirname)"/sdk/*/Microsoft/Microsoft.NET.Build.Extensions/net461/lib/*.dll "$out"/ 2>/dev/null
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 rm -f "$out/ergebnis.xml"
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/CM38.Tests.dll" -xml "$out/ergebnis.xml" -parallel none
+LD_PRELOAD="$PWD/stubs/bin/ptyioctl.so" xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/CM38.Tests.dll" -xml "$out/ergebnis.xml" -parallel none
 python3 - "$out/ergebnis.xml" <<'PY'
 import sys, xml.etree.ElementTree as ET
 try:

@@ -285,7 +285,7 @@ Public Class frmHintergrund
 
     End Sub
 
-    Private Sub tsmnuLesen_Click(sender As Object, e As EventArgs) Handles tsmnuLesen.Click
+    Private Sub tsmnuLesen_Click(sender As Object, e As EventArgs) Handles tsmnuLesen.Click, mnuLesen.Click
         ' Datenlogger auslesen
 
         'falls noch nicht gespeicherte Daten vorhanden sind, kommt Warnung
@@ -341,7 +341,7 @@ Public Class frmHintergrund
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub tsmnuLöschen_Click(sender As Object, e As EventArgs) Handles tsmnuLöschen.Click
+    Private Sub tsmnuLöschen_Click(sender As Object, e As EventArgs) Handles tsmnuLöschen.Click, mnuLöschen.Click
         If geLesen And Not geSpeichert Then
             If DatenVerlustWarnung() Then
                 Exit Sub
