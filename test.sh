@@ -9,7 +9,8 @@ out=Tests/bin/Debug/net48
 cp -n "$(readlink -f "$(command -v dotnet)" | xargs dirname)"/sdk/*/Microsoft/Microsoft.NET.Build.Extensions/net461/lib/*.dll "$out"/ 2>/dev/null
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 rm -f "$out/ergebnis.xml"
-LD_PRELOAD="$PWD/stubs/bin/ptyioctl.so" xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/CM38.Tests.dll" -xml "$out/ergebnis.xml" -parallel none
+bash stubs/drucker.sh >/dev/null 2>&1
+HOME=$(mktemp -d) LD_PRELOAD="$PWD/stubs/bin/ptyioctl.so" xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/CM38.Tests.dll" -xml "$out/ergebnis.xml" -parallel none
 python3 - "$out/ergebnis.xml" <<'PY'
 import sys, xml.etree.ElementTree as ET
 try:

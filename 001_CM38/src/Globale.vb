@@ -40,10 +40,12 @@ Module Globale
 
     Private Const LOW_SPEED As Integer = 4800
     Private Const HIGH_SPEED As Integer = 38400
-    ' Ein Messwert belegt 4 Speicherzellen: Zeitpunkt (Sekunden seit 1.1.2000), O2 und Temperatur in Zehnteln, Reserve
+    ' Ein Messwert belegt 4 Speicherzellen: Zeitpunkt (Sekunden seit 1.1.2000), O2 und Temperatur in Zehnteln, Reserve.
+    ' Davor liegt der Kopf des Speichers (ebenfalls 4 Zellen), so zeigt auch ein leerer CM38 auf Zelle 4.
     Private Const ZELLEN_JE_WERT As Integer = 4
+    Private Const KOPF_ZELLEN As Integer = 4
     ' Speichergröße des CM38 in Zellen
-    Private Const SPEICHER_ZELLEN As Integer = 1675 * ZELLEN_JE_WERT
+    Private Const SPEICHER_ZELLEN As Integer = KOPF_ZELLEN + 1675 * ZELLEN_JE_WERT
     Private ReadOnly Nullzeit As New Date(2000, 1, 1)
 
     Private schnittStelle As New SerialPort
@@ -100,7 +102,10 @@ Module Globale
             Dim antwort(11) As Byte
             Dim gelesen As Integer = 0
             While gelesen < antwort.Length
-                gelesen += schnittStelle.Read(antwort, gelesen, antwort.Length - gelesen)
+                ' 0 Bytes: die Gegenstelle ist fort
+                Dim anzahl As Integer = schnittStelle.Read(antwort, gelesen, antwort.Length - gelesen)
+                If anzahl = 0 Then Throw New IOException()
+                gelesen += anzahl
             End While
             Dim prüfung As Byte = 0
             For i As Integer = 1 To 8
@@ -132,7 +137,7 @@ Module Globale
 #Region "Datenlogger"
 
     ''' <summary>
-    ''' Liest den Speicherzeiger (4 Zellen je Messwert); 0, wenn der CM38 nicht antwortet.
+    ''' Liest den Speicherzeiger (Kopf und 4 Zellen je Messwert); 0, wenn der CM38 nicht antwortet.
     ''' </summary>
     Public Function glob_DatenLoggerZeigerLesen() As Integer
         Dim zeiger As Integer? = Befehl(BEF_ZEIGER, 0)
@@ -142,11 +147,11 @@ Module Globale
     End Function
 
     Public Sub glob_HighSpeed()
-        If Befehl(BEF_GESCHWINDIGKEIT, HIGH_SPEED) = HIGH_SPEED Then baudRate = HIGH_SPEED
+        If Befehl(BEF_GESCHWINDIGKEIT, HIGH_SPEED).Equals(HIGH_SPEED) Then baudRate = HIGH_SPEED
     End Sub
 
     Public Sub glob_LowSpeed()
-        If Befehl(BEF_GESCHWINDIGKEIT, LOW_SPEED) = LOW_SPEED Then baudRate = LOW_SPEED
+        If Befehl(BEF_GESCHWINDIGKEIT, LOW_SPEED).Equals(LOW_SPEED) Then baudRate = LOW_SPEED
     End Sub
 
     ''' <summary>
@@ -155,13 +160,13 @@ Module Globale
     Public Sub glob_DatenLesen()
         If Not Öffnen() Then Exit Sub
         Dim zeiger As Integer? = Austausch(BEF_ZEIGER, 0)
-        Dim anzahl As Integer = If(zeiger, 0) \ ZELLEN_JE_WERT
+        Dim anzahl As Integer = Math.Max(If(zeiger, 0) - KOPF_ZELLEN, 0) \ ZELLEN_JE_WERT
         ReDim MessDatum(Math.Max(anzahl - 1, 0)), OZwei(Math.Max(anzahl - 1, 0)), Temp(Math.Max(anzahl - 1, 0))
         datenSatz = 0
         For i As Integer = 0 To anzahl - 1
-            Dim zeitpunkt As Integer? = Austausch(BEF_LESEN, i * ZELLEN_JE_WERT)
-            Dim o2 As Integer? = Austausch(BEF_LESEN, i * ZELLEN_JE_WERT + 1)
-            Dim grad As Integer? = Austausch(BEF_LESEN, i * ZELLEN_JE_WERT + 2)
+            Dim zeitpunkt As Integer? = Austausch(BEF_LESEN, KOPF_ZELLEN + i * ZELLEN_JE_WERT)
+            Dim o2 As Integer? = Austausch(BEF_LESEN, KOPF_ZELLEN + i * ZELLEN_JE_WERT + 1)
+            Dim grad As Integer? = Austausch(BEF_LESEN, KOPF_ZELLEN + i * ZELLEN_JE_WERT + 2)
             If Not (zeitpunkt.HasValue And o2.HasValue And grad.HasValue) Then Exit For
             MessDatum(i) = Nullzeit.AddSeconds(zeitpunkt.Value)
             OZwei(i) = o2.Value / 10
@@ -176,7 +181,7 @@ Module Globale
     ''' Löscht den Speicher des CM38; True, wenn der CM38 das Löschen bestätigt.
     ''' </summary>
     Public Function glob_DatenLoggerLöschen() As Boolean
-        Return Befehl(BEF_LÖSCHEN, 0) = 1
+        Return Befehl(BEF_LÖSCHEN, 0).Equals(1)
     End Function
 
     Public Function glob_DatumLesen() As String
@@ -196,7 +201,7 @@ Module Globale
     ''' </summary>
     Public Function glob_DatumÄndern() As Boolean
         Dim datum As Integer = CInt(Format(Now, "yyyyMMdd"))
-        Return Befehl(BEF_DATUM_STELLEN, datum) = datum
+        Return Befehl(BEF_DATUM_STELLEN, datum).Equals(datum)
     End Function
 
     ''' <summary>
@@ -204,7 +209,7 @@ Module Globale
     ''' </summary>
     Public Function glob_ZeitÄndern() As Boolean
         Dim zeit As Integer = CInt(Format(Now, "HHmmss"))
-        Return Befehl(BEF_ZEIT_STELLEN, zeit) = zeit
+        Return Befehl(BEF_ZEIT_STELLEN, zeit).Equals(zeit)
     End Function
 
 #End Region

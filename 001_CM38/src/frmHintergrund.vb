@@ -30,7 +30,7 @@ Public Class frmHintergrund
                 Case "de"
                     sKultur = "de-DE"
                 Case "en"
-                    sKultur = "en-EN"
+                    sKultur = "en-GB"
                 Case "es"
                     sKultur = "es-ES"
                 Case "fr"
@@ -109,7 +109,7 @@ Public Class frmHintergrund
 
     Private Sub tsmEn_Click(sender As Object, e As EventArgs) Handles tsmEn.Click, mnuSEn.Click
         ' Sprache auf Englisch umstellen...
-        If My.Application.UICulture.Name = "en-EN" Or My.Application.UICulture.Name = "en" Then Exit Sub
+        If My.Application.UICulture.Name = "en-GB" Or My.Application.UICulture.Name = "en" Then Exit Sub
         SprachUmstellung("en")
     End Sub
 

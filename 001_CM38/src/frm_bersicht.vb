@@ -218,7 +218,7 @@ Public Class frmÜbersicht
 
         Dim x As Short = 0 + k
         ' Short holds at most 32767, so a larger DatenSatz raises an overflow here.
-        Dim Y As Short = DatenSatz
+        Dim Y As Short = DatenSatz - 1
 
         For x = x To Y
             ' Druck als For zum Druck über mehrere Seiten
@@ -288,16 +288,16 @@ Public Class frmÜbersicht
             ' Rows start at 30 mm and step 5 mm, so the break at 250 mm gives 45 rows per page. k
             ' keeps the index the next PrintPage call starts from.
             If myLinie >= 250 Then
-                ' aktuelle Position vor For ist x neuer kommt in For richtige Anzahl x
+                ' die nächste Seite beginnt mit dem Datensatz nach x
                 j = 0
                 myLinie = 25
-                k = x
+                k = x + 1
                 e.HasMorePages = True
                 Exit For
             Else
                 ' On the last record k goes back to 0, so a later print job starts at the first
                 ' row.
-                If x = DatenSatz Then
+                If x = Y Then
                     ' wenn wir zeile > 250 rausgehen - My.index für Drucke klappt dann nicht
                     j = 0
                     k = 0

@@ -48,15 +48,17 @@ Module Program
         Select Case befehl
             Case 29 ' Init
                 ergebnis = 4
-            Case 30 ' Speicherzeiger: 4 Zellen je Messwert
-                ergebnis = messwerte.Count * 4
-            Case 31 ' Speicherzelle lesen
-                Dim m = messwerte(wert \ 4)
-                Select Case wert Mod 4
-                    Case 0 : ergebnis = CInt((m.Item1 - Nullzeit).TotalSeconds)
-                    Case 1 : ergebnis = CInt(Math.Round(m.Item2 * 10))
-                    Case 2 : ergebnis = CInt(Math.Round(m.Item3 * 10))
-                End Select
+            Case 30 ' Speicherzeiger: 4 Zellen Kopf, dann 4 Zellen je Messwert
+                ergebnis = 4 + messwerte.Count * 4
+            Case 31 ' Speicherzelle lesen (ab Zelle 4)
+                If wert >= 4 And wert \ 4 - 1 < messwerte.Count Then
+                    Dim m = messwerte(wert \ 4 - 1)
+                    Select Case wert Mod 4
+                        Case 0 : ergebnis = CInt((m.Item1 - Nullzeit).TotalSeconds)
+                        Case 1 : ergebnis = CInt(Math.Round(m.Item2 * 10))
+                        Case 2 : ergebnis = CInt(Math.Round(m.Item3 * 10))
+                    End Select
+                End If
             Case 32 ' Speicher löschen
                 messwerte.Clear()
                 ergebnis = 1
