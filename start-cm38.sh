@@ -8,7 +8,7 @@ set -u
 cd "$(dirname "$0")"
 hier=$PWD
 dotnet build CM38.slnx -v q -nologo >/dev/null || exit 1
-mkdir -p stubs/bin && gcc -shared -fPIC -o stubs/bin/ptyioctl.so stubs/ptyioctl.c -ldl || exit 1
+bash stubs/logger.sh --bauen || exit 1
 ziel=/MelmeNia/bin
 mkdir -p $ziel
 cp -r 001_CM38/src/bin/Debug/net48/. 002_PrireRix/src/bin/Debug/net48/. $ziel/

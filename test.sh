@@ -3,7 +3,7 @@
 set -u
 cd "$(dirname "$0")"
 dotnet build CM38.slnx -v q -nologo || exit 1
-mkdir -p stubs/bin && gcc -shared -fPIC -o stubs/bin/ptyioctl.so stubs/ptyioctl.c -ldl || exit 1
+bash stubs/logger.sh --bauen || exit 1
 out=Tests/bin/Debug/net48
 # Debians Mono bringt keine Fassaden (System.Runtime, netstandard) mit: die des SDK daneben legen
 cp -n "$(readlink -f "$(command -v dotnet)" | xargs dirname)"/sdk/*/Microsoft/Microsoft.NET.Build.Extensions/net461/lib/*.dll "$out"/ 2>/dev/null

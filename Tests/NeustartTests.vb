@@ -1,0 +1,62 @@
+''' <summary>
+''' CM38 wie ein Benutzer: gestartet mit dem Startbefehl der README (start-cm38.sh), bedient mit
+''' Tasten (xdotool) unter Xvfb.
+''' </summary>
+<Collection("CM38")>
+Public Class NeustartTests
+
+    Private Shared Function Xdotool(argumente As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("xdotool", argumente) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim ausgabe As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return ausgabe.Trim()
+    End Function
+
+    Private Shared Sub Fenster(titel As String)
+        Assert.True(Warten(Function() Xdotool("search --onlyvisible --name """ & titel & """") <> "", 30), "kein Fenster " & titel)
+        Threading.Thread.Sleep(700)
+    End Sub
+
+    Private Shared Function CM38Prozesse() As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("pgrep", "-f CM38\.exe$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return p.StandardOutput.ReadToEnd().Trim()
+    End Function
+
+    Private Shared Function Einstellungen(heim As String) As String
+        Dim datei As String = Directory.GetFiles(heim, "user.config", SearchOption.AllDirectories).FirstOrDefault()
+        Return If(datei Is Nothing, "", File.ReadAllText(datei))
+    End Function
+
+    <Fact>
+    Public Sub ErsterStartSprachwechselÜberPrireRixUndBeenden()
+        Dim heim As String = NeuerOrdner()
+        Dim psi As New ProcessStartInfo("bash", """" & Path.Combine(Wurzel, "start-cm38.sh") & """") With {.UseShellExecute = False}
+        psi.EnvironmentVariables("HOME") = heim
+        Process.Start(psi)
+        Try
+            Fenster("Sprache / Language")
+            Xdotool("key Return")
+            Fenster("Erster Start")
+            Xdotool("key Return")
+            Fenster("Einstellungen")
+            Xdotool("key Return")
+            ' Load endet mit dem Speichern der Einstellungen (Sprache de, NeuStart False)
+            Assert.True(Warten(Function() Einstellungen(heim).Contains("<value>de</value>"), 20))
+            Assert.True(Directory.Exists(Path.Combine(heim, "CM38")))
+            Threading.Thread.Sleep(1000)
+            Dim erster As String = CM38Prozesse()
+
+            Xdotool("key alt+p Down Return")
+            Fenster("Sprachumstellung")
+            Xdotool("key Return")
+            Assert.True(Warten(Function() CM38Prozesse() <> "" AndAlso CM38Prozesse() <> erster, 30), "kein Neustart")
+            Assert.Contains("<value>en</value>", Einstellungen(heim))
+            Fenster("^CM38$")
+
+            Xdotool("key alt+f x")
+            Assert.True(Warten(Function() CM38Prozesse() = "", 20), "Exit beendet CM38 nicht")
+        Finally
+            Process.Start("pkill", "-f CM38\.exe$").WaitForExit()
+        End Try
+    End Sub
+End Class
