@@ -27,8 +27,7 @@ Module Globale
 
 #Region "Protokoll des CM38"
 
-    ' Befehle im Byte 4 des Telegramms (Init = 29 wie in frmSetup.AutoComTest)
-    Private Const BEF_INIT As Byte = 29
+    ' Befehle im Byte 4 des Telegramms (Init = 29 sendet frmSetup.AutoComTest selbst)
     Private Const BEF_ZEIGER As Byte = 30
     Private Const BEF_LESEN As Byte = 31
     Private Const BEF_LÖSCHEN As Byte = 32
