@@ -254,7 +254,7 @@ Public Class DateiDruckDiagrammTests
         Messwerte(2)
         Global.CM38.My.MyProject.Forms.frmÜbersicht.DatenAnzeigen()
         Using d As New Dialoge(DialogResult.Yes)
-            h.tsmnuTabVerwerfen.PerformClick()
+            h.mnuTabVerwerfen.PerformClick()
             Assert.Single(d.Meldungen)
         End Using
         Assert.Equal(0, Global.CM38.My.MyProject.Forms.frmÜbersicht.dgvDaten.Rows.Count)

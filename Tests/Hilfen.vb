@@ -135,9 +135,14 @@ Friend Module Hilfe
 
     Private ersatz As Process
 
+    ''' <summary>Beendet den vom Test gestarteten Logger-Ersatz und seine Kinder (socat, mono) über ihre Prozess-Ids.</summary>
     Private Sub LoggerBeenden()
-        Process.Start("pkill", "-f CM38Logger.exe").WaitForExit()
-        Process.Start("pkill", "-f cm38-logger").WaitForExit()
+        If ersatz Is Nothing OrElse ersatz.HasExited Then Return
+        Dim kinder As Process = Process.Start(New ProcessStartInfo("pgrep", "-P " & ersatz.Id) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim ids As String = kinder.StandardOutput.ReadToEnd().Replace(vbLf, " ")
+        kinder.WaitForExit()
+        Process.Start("kill", ids & ersatz.Id).WaitForExit()
+        ersatz.WaitForExit(5000)
         Threading.Thread.Sleep(200)
     End Sub
 

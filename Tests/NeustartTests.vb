@@ -33,6 +33,7 @@ Public Class NeustartTests
         Dim psi As New ProcessStartInfo("bash", """" & Path.Combine(Wurzel, "start-cm38.sh") & """") With {.UseShellExecute = False}
         psi.EnvironmentVariables("HOME") = heim
         Process.Start(psi)
+        Dim gesehen As New List(Of String)
         Try
             Fenster("Sprache / Language")
             Xdotool("key Return")
@@ -45,18 +46,22 @@ Public Class NeustartTests
             Assert.True(Directory.Exists(Path.Combine(heim, "CM38")))
             Threading.Thread.Sleep(1000)
             Dim erster As String = CM38Prozesse()
+            gesehen.Add(erster)
 
             Xdotool("key alt+p Down Return")
             Fenster("Sprachumstellung")
             Xdotool("key Return")
             Assert.True(Warten(Function() CM38Prozesse() <> "" AndAlso CM38Prozesse() <> erster, 30), "kein Neustart")
+            gesehen.Add(CM38Prozesse())
             Assert.Contains("<value>en</value>", Einstellungen(heim))
             Fenster("^CM38$")
 
             Xdotool("key alt+f x")
             Assert.True(Warten(Function() CM38Prozesse() = "", 20), "Exit beendet CM38 nicht")
         Finally
-            Process.Start("pkill", "-f CM38\.exe$").WaitForExit()
+            ' nur die CM38-Prozesse, die dieser Test gesehen hat
+            Dim ids As String = String.Join(" ", gesehen).Replace(vbLf, " ").Trim()
+            If ids <> "" Then Process.Start("kill", ids).WaitForExit()
         End Try
     End Sub
 End Class

@@ -363,7 +363,7 @@ Public Class frmHintergrund
         ' Only geLesen is reset, so no further loss warning appears for the cleared data.
         geLesen = False
     End Sub
-    Private Sub tsmnuTabVerwerfen_Click(sender As Object, e As EventArgs) Handles tsmnuTabVerwerfen.Click
+    Private Sub tsmnuTabVerwerfen_Click(sender As Object, e As EventArgs) Handles tsmnuTabVerwerfen.Click, mnuTabVerwerfen.Click
 
         If geLesen And Not geSpeichert Then
             If DatenVerlustWarnung() Then
