@@ -279,7 +279,7 @@ Public Class DateiDruckDiagrammTests
                                Return pdf IsNot Nothing AndAlso New FileInfo(pdf).Length > 0
                            End Function, 30))
         Threading.Thread.Sleep(1000)
-        Dim text As String = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        Dim text As String = Ausgabe("pdftotext", "-layout """ & pdf & """ -")
         Dim seiten() As String = text.Split(ChrW(12)).Where(Function(s) s.Trim() <> "").ToArray()
         Assert.Equal(3, seiten.Length)
         Dim nummern As New List(Of Integer)

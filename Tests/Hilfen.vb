@@ -70,6 +70,14 @@ Friend Module Hilfe
         ziel.GetType().GetMethod(methode, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(ziel, New Object() {ziel, EventArgs.Empty})
     End Sub
 
+    ''' <summary>Startet ein Programm, wartet auf sein Ende und gibt seine Ausgabe zurück.</summary>
+    Public Function Ausgabe(programm As String, argumente As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo(programm, argumente) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
     Public Function NeuerOrdner() As String
         Dim ordner As String = Path.Combine(Path.GetTempPath(), "cm38test_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(ordner)
@@ -138,9 +146,7 @@ Friend Module Hilfe
     ''' <summary>Beendet den vom Test gestarteten Logger-Ersatz und seine Kinder (socat, mono) über ihre Prozess-Ids.</summary>
     Private Sub LoggerBeenden()
         If ersatz Is Nothing OrElse ersatz.HasExited Then Return
-        Dim kinder As Process = Process.Start(New ProcessStartInfo("pgrep", "-P " & ersatz.Id) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim ids As String = kinder.StandardOutput.ReadToEnd().Replace(vbLf, " ")
-        kinder.WaitForExit()
+        Dim ids As String = Ausgabe("pgrep", "-P " & ersatz.Id).Replace(vbLf, " ")
         Process.Start("kill", ids & ersatz.Id).WaitForExit()
         ersatz.WaitForExit(5000)
         Threading.Thread.Sleep(200)

@@ -6,10 +6,7 @@
 Public Class NeustartTests
 
     Private Shared Function Xdotool(argumente As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("xdotool", argumente) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim ausgabe As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return ausgabe.Trim()
+        Return Ausgabe("xdotool", argumente).Trim()
     End Function
 
     Private Shared Sub Fenster(titel As String)
@@ -18,8 +15,7 @@ Public Class NeustartTests
     End Sub
 
     Private Shared Function CM38Prozesse() As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("pgrep", "-f CM38\.exe$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Return p.StandardOutput.ReadToEnd().Trim()
+        Return Ausgabe("pgrep", "-f CM38\.exe$").Trim()
     End Function
 
     Private Shared Function Einstellungen(heim As String) As String
