@@ -163,9 +163,10 @@ Module Globale
         ReDim MessDatum(Math.Max(anzahl - 1, 0)), OZwei(Math.Max(anzahl - 1, 0)), Temp(Math.Max(anzahl - 1, 0))
         datenSatz = 0
         For i As Integer = 0 To anzahl - 1
-            Dim zeitpunkt As Integer? = Austausch(BEF_LESEN, KOPF_ZELLEN + i * ZELLEN_JE_WERT)
-            Dim o2 As Integer? = Austausch(BEF_LESEN, KOPF_ZELLEN + i * ZELLEN_JE_WERT + 1)
-            Dim grad As Integer? = Austausch(BEF_LESEN, KOPF_ZELLEN + i * ZELLEN_JE_WERT + 2)
+            Dim zelle As Integer = KOPF_ZELLEN + i * ZELLEN_JE_WERT
+            Dim zeitpunkt As Integer? = Austausch(BEF_LESEN, zelle)
+            Dim o2 As Integer? = Austausch(BEF_LESEN, zelle + 1)
+            Dim grad As Integer? = Austausch(BEF_LESEN, zelle + 2)
             If Not (zeitpunkt.HasValue And o2.HasValue And grad.HasValue) Then Exit For
             MessDatum(i) = Nullzeit.AddSeconds(zeitpunkt.Value)
             OZwei(i) = o2.Value / 10
