@@ -72,6 +72,7 @@ Public Class Form1
         ' The timer ticks every 1000 ms and zähler starts at 5, so the restart runs on the fifth
         ' tick, about 5 seconds after loading.
         If zähler = 0 Then
+            Timer1.Stop()
             Try
                 Dim myProcess As New Process()
 
