@@ -256,6 +256,7 @@ Public Class frmHintergrund
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Resources.frmHintergrund_DruckProblemC)
         End Try
+        g.Dispose()
 
     End Sub
 
@@ -423,8 +424,9 @@ Public Class frmHintergrund
 
     Private Sub tsmnuUhrStellen_Click(sender As Object, e As EventArgs) Handles mnuUhrStellen.Click, tsmnuUhrStellen.Click
         Me.Cursor = Cursors.WaitCursor
-        If glob_DatumÄndern() And glob_ZeitÄndern() Then MessageBox.Show(Now() & My.Resources.frmHintergrund_UhrStOK)
-        If Not glob_DatumÄndern() Or Not glob_ZeitÄndern() Then MessageBox.Show(My.Resources.frmHintergrund_UhrStProb)
+        Dim uhrGestellt As Boolean = glob_DatumÄndern() And glob_ZeitÄndern()
+        If uhrGestellt Then MessageBox.Show(Now() & My.Resources.frmHintergrund_UhrStOK)
+        If Not uhrGestellt Then MessageBox.Show(My.Resources.frmHintergrund_UhrStProb)
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -111,6 +111,7 @@ Public Class frmSetup
                 'Automatisch jeden ComPort prüfen
                 Dim comPorts() As String = System.IO.Ports.SerialPort.GetPortNames()
                 Array.Sort(comPorts)
+                SchnittStelle = ""
                 For Each comPort As String In comPorts
                     cboComPort.Text = comPort
                     ' Only a reply value whose string is "4" counts as found. Any other value or

@@ -38,8 +38,8 @@ Public Class frmÜbersicht
         lblProZehnt.Left = ProgressBar1.Left + 210
         DatenGelesen = False
         pnlGesamt.Left = Me.Width / 2 - pnlGesamt.Width / 2
-        lblCM.Left = Me.Width / 2 - lblDateiName.Width / 2
-        lblDateiName.Left = Me.Width / 2 - lblCM.Width / 2
+        lblCM.Left = Me.Width / 2 - lblCM.Width / 2
+        lblDateiName.Left = Me.Width / 2 - lblDateiName.Width / 2
         picUELogo.Left = Me.Width - 221
 
         dgvDaten.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -50,7 +50,7 @@ Public Class frmÜbersicht
         geladen = True
     End Sub
 
-    Private Sub frmSetup_HelpRequested(sender As Object, hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+    Private Sub frmSetup_HelpRequested(sender As Object, hlpevent As System.Windows.Forms.HelpEventArgs)
         Help.ShowHelp(Me, frmHintergrund.meineHilfe.HelpNamespace, HelpNavigator.TopicId, "1007") 'Neu mit Hilfe2
     End Sub
 
@@ -66,6 +66,7 @@ Public Class frmÜbersicht
             e.Graphics.DrawLine(gpen, h, -10, h, Me.Height + 20)
             h += 5
         End While
+        gpen.Dispose()
 
         Dim f As Font = CustomFont.GetInstance(36, FontStyle.Regular)
         Dim stFormat As StringFormat = New StringFormat()
@@ -78,6 +79,8 @@ Public Class frmÜbersicht
         e.Graphics.RotateTransform(-90)
 
         e.Graphics.DrawString(myString, f, Brushes.Snow, (lblCM.Top - 10) * -1, 20, stFormat)
+        f.Dispose()
+        stFormat.Dispose()
         ' Without the reset, later drawing in this paint pass would stay rotated.
         e.Graphics.ResetTransform()
     End Sub
@@ -208,6 +211,7 @@ Public Class frmÜbersicht
         Dim myLinie As Integer = 25
         Dim myLinienAbstand As Integer = 5
 
+        mFont.Dispose()
         mFont = New Font("Arial", 12, FontStyle.Bold Or FontStyle.Underline)
         stFormat.Alignment = StringAlignment.Center
         g.DrawString("Daten CM38", mFont, myBrush, 105, 15, stFormat)
@@ -228,6 +232,7 @@ Public Class frmÜbersicht
             If x - k = 0 Then
                 ' 'Überschrift bescheiben
                 e.Graphics.PageUnit = Drawing.GraphicsUnit.Millimeter
+                mFont.Dispose()
                 mFont = New Font("Arial", 11, FontStyle.Bold)
                 myString = "Nr"
                 g.DrawString(myString, mFont, myBrush, 64.5, myLinie + 0.5, stFormat)
@@ -254,6 +259,7 @@ Public Class frmÜbersicht
 
             End If
             '2. Zeile
+            mFont.Dispose()
             mFont = New Font("Arial", 10, FontStyle.Regular)
 
             ' The line moves down before the row is drawn, so the first data row sits at 30 mm,
@@ -311,16 +317,19 @@ Public Class frmÜbersicht
         ' -----------------------------------------------------
         ' Fusszeile
         ' -----------------------------------------------------
+        mFont.Dispose()
         mFont = New Font("Arial", 8)
         myString = Format(Now, "d")
         ' The footer at 265 mm lies below the lowest row, which ends at 255 mm.
         g.DrawString(myString, mFont, myBrush, 15, 265)
 
+        mFont.Dispose()
         mFont = New Font("Arial", 10)
         stFormat.Alignment = StringAlignment.Center
         myString = "Seite " & SeitenZähler
         g.DrawString(myString, mFont, myBrush, 105, 265, stFormat)
 
+        mFont.Dispose()
         mFont = New Font("Arial", 5)
         stFormat.Alignment = StringAlignment.Far
         myString = "Beispiel Sensorik © " & Year(Now)
@@ -331,7 +340,9 @@ Public Class frmÜbersicht
         If e.HasMorePages = False Then SeitenZähler = 1
 
         ' mFont is left at Arial 10 for the next call.
+        mFont.Dispose()
         mFont = New Font("Arial", 10)
+        meinStift.Dispose() : myBrush.Dispose() : stFormat.Dispose()
     End Sub
 
     Private Sub picUELogo_DoubleClick(sender As Object, e As EventArgs) Handles picUELogo.DoubleClick
