@@ -34,14 +34,13 @@ Public Class frmSetup
         cboComPort.Items.Clear()
         Dim comPorts() As String = System.IO.Ports.SerialPort.GetPortNames()
         Array.Sort(comPorts)
-        cboComPort.Items.Clear()
         For Each comPort As String In comPorts
             ' A port is listed only if it can be opened. Ports that are busy or missing throw and
             ' are skipped.
             Try
                 With SerialPort1
                     .PortName = comPort
-                    .ReadTimeout = Int32.Parse(500)
+                    .ReadTimeout = 500
                     .Open()
                 End With
             Catch ex As Exception
@@ -57,7 +56,6 @@ Public Class frmSetup
         cboComPort.Enabled = Not My.Settings.AutoComPort
         chkAutoInterface.Checked = My.Settings.AutoComPort
 
-        chkAutoInterface.Checked = My.Settings.AutoComPort
         txtSpeicherPfad.Text = speicherPfad
         cboGrafikFormat.Text = My.Settings.GrafikFormat
         'Drucker für Liste ermitteln
@@ -73,8 +71,6 @@ Public Class frmSetup
 
         cboDrucker.Text = IIf(IsNothing(My.Settings.Drucker) Or My.Settings.Drucker = "",
                               StandardDrucker, My.Settings.Drucker)
-        cboDrucker.Text = IIf(IsNothing(My.Settings.Drucker) Or My.Settings.Drucker = "",
-                              StandardDrucker, My.Settings.Drucker)
 
         'freigeben
         geLaden = True
@@ -84,7 +80,7 @@ Public Class frmSetup
     Private Sub cboComPort_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cboComPort.SelectedIndexChanged
         If Not geLaden Then Exit Sub
         'Veränderungen festhalten
-        If sender.SelectedIndex > -1 Then geändert = 1 'True
+        If sender.SelectedIndex > -1 Then geändert = True
     End Sub
 
     Private Sub chkAutoInterface_CheckedChanged(sender As Object, e As System.EventArgs) Handles chkAutoInterface.CheckedChanged
@@ -97,14 +93,14 @@ Public Class frmSetup
             ' Save stays disabled while the question and the port scan run, so Enter cannot save
             ' halfway.
             btnSpeichern.Enabled = False
-            Dim nummer As DialogResult = MessageBox.Show(My.Resources.frmSetup_AutoInterfaceFrage1 & Chr(13) & Chr(10) & Chr(13) & Chr(10) &
-                                                         My.Resources.frmSetup_AutoInterfaceFrage2,
-                                                         "Auto-Setup", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            If nummer = System.Windows.Forms.DialogResult.No Then
+            Dim antwort As DialogResult = MessageBox.Show(My.Resources.frmSetup_AutoInterfaceFrage1 & vbCrLf & vbCrLf &
+                                                          My.Resources.frmSetup_AutoInterfaceFrage2,
+                                                          "Auto-Setup", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            If antwort = System.Windows.Forms.DialogResult.No Then
                 ' Clearing geLaden first makes the re-entered CheckedChanged stop after
                 ' re-enabling the port list, skipping the question.
-                geLaden = 0 'nicht ereignisgesteuerte Aufrufe verhindern
-                chkAutoInterface.Checked = 0
+                geLaden = False 'nicht ereignisgesteuerte Aufrufe verhindern
+                chkAutoInterface.Checked = False
                 geLaden = True
             Else
                 Cursor = Cursors.AppStarting
@@ -126,7 +122,7 @@ Public Class frmSetup
                                     My.Resources.frmSetup_CMNichtGefundenCaption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     ' Here geLaden is still True, so unchecking re-enters this handler and runs
                     ' the manual branch.
-                    chkAutoInterface.Checked = 0
+                    chkAutoInterface.Checked = False
                     cboComPort.Text = My.Resources.Auswahl
                 Else
                     cboComPort.Text = SchnittStelle
@@ -142,8 +138,6 @@ Public Class frmSetup
     End Sub
 
     Private Function AutoComTest(ByVal portName As String) As String
-        Dim rückgabe As String
-
         '///////// aktuellen Wert abfragen ///////////
         Dim Flag As Integer
         ' Twelve bytes, indexes 0 to 11, are all written. Index 11 stays 0, index 0 is the start
@@ -175,7 +169,7 @@ Public Class frmSetup
                 .BaudRate = 4800
                 .DataBits = 8
                 .Parity = IO.Ports.Parity.None
-                .StopBits = 1
+                .StopBits = IO.Ports.StopBits.One
                 Try
                     .Open()
                     .Write(txmode, 0, txmode.Count) 'Senden
@@ -185,17 +179,12 @@ Public Class frmSetup
                     Threading.Thread.Sleep(500) 'Pause für Antwort   0,5 oder 3(*100ms)
                     .Read(rxPacket, 0, 10)
                     'Return Dezimalwert übertragen Byte(6-9) (bytes 1-4 = header)
-                    Dim rxValue(4) As Byte
-                    Dim crcValue As String = ""
-                    For i As Integer = 0 To 3
-                        ' Reply bytes 5 to 8 are read as a machine-order Int32. For example, 04 00
-                        ' 00 00 gives 4.
-                        rxValue(i) = rxPacket(i + 5)
-                    Next
-                    Dim dlg As Integer = BitConverter.ToInt32(rxValue, 0)
+                    ' Reply bytes 5 to 8 are read as a machine-order Int32. For example, 04 00
+                    ' 00 00 gives 4.
+                    Dim dlg As Integer = BitConverter.ToInt32(rxPacket, 5)
                     Threading.Thread.Sleep(10) 'Pause zur Sicherheit nach Auslesen 10
                     ' This Integer is returned as its string, and Finally still closes the port.
-                    Return Math.Round(dlg, 1)
+                    Return dlg
                 Catch ex As Exception
                 Finally
                     Try
@@ -206,14 +195,13 @@ Public Class frmSetup
                 End Try
             End If
         End With
-        ' rückgabe is never assigned, so Nothing comes back when the port was already open or any
-        ' step threw.
-        Return rückgabe
+        ' Nothing comes back when the port was already open or any step threw.
+        Return Nothing
     End Function
 
     Private Sub btnAbbrechen_Click(sender As System.Object, e As System.EventArgs) Handles btnAbbrechen.Click
         If geändert Then
-            If MessageBox.Show(My.Resources.frmSetup_AbbrechenWarnungText1 & Chr(13) & Chr(10) &
+            If MessageBox.Show(My.Resources.frmSetup_AbbrechenWarnungText1 & vbCrLf &
                             My.Resources.frmSetup_AbbrechenWarnungText2,
                             My.Resources.frmSetup_AbbrechenWarnungCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) =
                  System.Windows.Forms.DialogResult.No Then
@@ -247,7 +235,7 @@ Public Class frmSetup
     Private Sub txtSpeicherPfad_TextChanged(sender As Object, e As System.EventArgs) Handles txtSpeicherPfad.TextChanged
         If Not geLaden Then Exit Sub
         'Veränderungen festhalten
-        geändert = 1 'True
+        geändert = True
     End Sub
 
     Private Sub btnPfadÄndern_Click(sender As Object, e As System.EventArgs) Handles btnPfadÄndern.Click
@@ -261,7 +249,7 @@ Public Class frmSetup
     Private Sub cboDrucker_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cboDrucker.SelectedIndexChanged, cboGrafikFormat.SelectedIndexChanged
         If Not geLaden Then Exit Sub
         'Veränderungen festhalten
-        If sender.SelectedIndex > -1 Then geändert = 1 'True
+        If sender.SelectedIndex > -1 Then geändert = True
     End Sub
 
 End Class
