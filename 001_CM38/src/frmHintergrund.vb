@@ -57,15 +57,12 @@ Public Class frmHintergrund
 
         '' erster Aufruf der Einstellungen
 
-        Dim dsSetup As New Form
         If My.Settings.NeuStart Then
             Dim erg As DialogResult = frmSprachWahl.ShowDialog
             If erg = Windows.Forms.DialogResult.OK Then
-                Dim stext As String = My.Resources.frmHintergrund_NeuStartText
-                MessageBox.Show(stext, My.Resources.frmHintergrund_NeuStartCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                dsSetup = frmSetup
+                MessageBox.Show(My.Resources.frmHintergrund_NeuStartText, My.Resources.frmHintergrund_NeuStartCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 'Setup als modalen Dialog aufrufen
-                Dim res As DialogResult = dsSetup.ShowDialog()
+                Dim res As DialogResult = frmSetup.ShowDialog()
 
                 If res <> DialogResult.OK Then
                     MessageBox.Show(My.Resources.frmHintergrund_EinstAbbruchText, My.Resources.frmHintergrund_EinstAbbruchCaption)
@@ -91,9 +88,8 @@ Public Class frmHintergrund
 
         HilfeEinstellungen()
 
-        Dim dsÜbersicht As Form = frmÜbersicht
-        dsÜbersicht.MdiParent = Me
-        dsÜbersicht.Show()
+        frmÜbersicht.MdiParent = Me
+        frmÜbersicht.Show()
         geLaden = True
     End Sub
 
@@ -250,9 +246,7 @@ Public Class frmHintergrund
         Try
             frmÜbersicht.k = 0
             DruckDoc.Print()
-            Dim sMeldung As String = My.Resources.frmHintergrund_DruckErfolgT
-
-            MessageBox.Show(sMeldung)
+            MessageBox.Show(My.Resources.frmHintergrund_DruckErfolgT)
         Catch ex As Exception
             MessageBox.Show(ex.Message, My.Resources.frmHintergrund_DruckProblemC)
         End Try
@@ -260,7 +254,7 @@ Public Class frmHintergrund
 
     End Sub
 
-    Private Sub mnuOffnen_Click(sender As Object, e As EventArgs) Handles mnuÖffnen.Click, tsmnuÖffnen.Click
+    Private Sub mnuÖffnen_Click(sender As Object, e As EventArgs) Handles mnuÖffnen.Click, tsmnuÖffnen.Click
         dlgDateiPfad.InitialDirectory = speicherPfad
         If dlgDateiPfad.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' Only the part after the last backslash is kept, for example "C:\Daten\m1.txt" gives
@@ -377,10 +371,8 @@ Public Class frmHintergrund
 
         ' After Close, the default instance is created anew, so Show displays an empty overview.
         frmÜbersicht.Close()
-        Dim dsÜbersicht As New Form
-        dsÜbersicht = frmÜbersicht
-        dsÜbersicht.MdiParent = Me
-        dsÜbersicht.Show()
+        frmÜbersicht.MdiParent = Me
+        frmÜbersicht.Show()
         datenSatz = 0
         ReDim MessDatum(0), OZwei(0), Temp(0)
 
