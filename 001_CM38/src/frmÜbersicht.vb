@@ -140,7 +140,7 @@ Public Class frmÜbersicht
     Public Sub DatenAnzeigen()
         ' Anzeige der Daten in eine DataGridview
 
-        If DatenSatz < 1 Then
+        If datenSatz < 1 Then
             MessageBox.Show(My.Resources.frmÜberSicht_SpLeerT1 & vbNewLine & My.Resources.frmÜberSicht_SpLeerT2, My.Resources.frmÜberSicht_SpLeerC, MessageBoxButtons.OK, MessageBoxIcon.Information)
             frmHintergrund.mnuDiagramm.Enabled = False
             Exit Sub
@@ -154,11 +154,11 @@ Public Class frmÜbersicht
         geLesen = False
 
         lblDateiName.Visible = frmHintergrund.vorhDatei
-        lblDateiName.Text = My.Resources.Datei & DateiName
+        lblDateiName.Text = My.Resources.Datei & dateiName
 
         frmHintergrund.geSpeichert = frmHintergrund.vorhDatei
 
-        For R = 0 To DatenSatz - 1
+        For R = 0 To datenSatz - 1
             ' "0000" pads the running number (7 gives 0007). "d" and "T" follow the current
             ' culture's short date and long time.
             Me.dgvDaten.Rows.Add(Format(R + 1, "0000"), Format(MessDatum(R), "d"), Format(MessDatum(R), "T"), Math.Round(OZwei(R), 1) & " %", Math.Round(Temp(R), 1) & "°C")
@@ -175,15 +175,13 @@ Public Class frmÜbersicht
         frmHintergrund.geLesen = True
 
         ' The height grows with the row count, e.g. 22 px rows × 100 records + 80 = 2280 px.
-        pnlGesamt.Height = dgvDaten.Rows(0).Height * DatenSatz + 80
+        pnlGesamt.Height = dgvDaten.Rows(0).Height * datenSatz + 80
 
         Me.Cursor = Cursors.Default
 
         lblCM.Select()
 
         geLesen = True
-
-        Me.Cursor = Cursors.Default
 
     End Sub
 
@@ -220,9 +218,9 @@ Public Class frmÜbersicht
         ' Daten speziell oder via foreach drucken
         ' -----------------------------------------------------
 
-        Dim x As Short = 0 + k
-        ' Short holds at most 32767, so a larger DatenSatz raises an overflow here.
-        Dim Y As Short = DatenSatz - 1
+        Dim x As Short = k
+        ' Short holds at most 32767, so a larger datenSatz raises an overflow here.
+        Dim Y As Short = datenSatz - 1
 
         For x = x To Y
             ' Druck als For zum Druck über mehrere Seiten
