@@ -27,13 +27,13 @@ Public Class Form1
         extName = If(s.Length > 2, s(2), "")
 
         'Sprachkennung
-        Dim ext_Sprache = If(s.Length > 3, s(3), "")
+        Dim extSprache = If(s.Length > 3, s(3), "")
 
         Dim s1 As String = "Bitte haben Sie einen Moment Geduld, "
         Dim s2 As String = " wird in wenigen Sekunden neu gestartet."
 
         ' Any other or missing language code keeps the German texts.
-        Select Case ext_Sprache
+        Select Case extSprache
             Case "en"
                 s1 = "Please wait a moment, "
                 s2 = " will be startet annew."
